@@ -205,8 +205,8 @@ Partial Class frmVbDlinqGrids
         'CustomersDataGridView
         '
         Me.CustomersDataGridView.AutoGenerateColumns = False
-        Me.CustomersDataGridView.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.CustomersDataGridView.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewTextBoxColumn4, Me.DataGridViewTextBoxColumn9, Me.DataGridViewTextBoxColumn10, Me.DataGridViewTextBoxColumn8, Me.DataGridViewTextBoxColumn6, Me.DataGridViewTextBoxColumn2, Me.DataGridViewTextBoxColumn11, Me.DataGridViewTextBoxColumn3, Me.DataGridViewTextBoxColumn7, Me.DataGridViewTextBoxColumn5, Me.DataGridViewTextBoxColumn1})
+        Me.CustomersDataGridView.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.CustomersDataGridView.DataSource = Me.CustomersBindingSource
         Me.CustomersDataGridView.Location = New System.Drawing.Point(13, 37)
         Me.CustomersDataGridView.Name = "CustomersDataGridView"
@@ -225,8 +225,8 @@ Partial Class frmVbDlinqGrids
         'OrdersDataGridView
         '
         Me.OrdersDataGridView.AutoGenerateColumns = False
-        Me.OrdersDataGridView.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.OrdersDataGridView.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewTextBoxColumn19, Me.DataGridViewTextBoxColumn18, Me.DataGridViewTextBoxColumn25, Me.DataGridViewTextBoxColumn22, Me.DataGridViewTextBoxColumn23, Me.DataGridViewTextBoxColumn14, Me.DataGridViewTextBoxColumn28, Me.DataGridViewTextBoxColumn17, Me.DataGridViewTextBoxColumn13, Me.DataGridViewTextBoxColumn15, Me.DataGridViewTextBoxColumn16, Me.DataGridViewTextBoxColumn24, Me.DataGridViewTextBoxColumn26, Me.DataGridViewTextBoxColumn12})
+        Me.OrdersDataGridView.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.OrdersDataGridView.DataSource = Me.OrdersBindingSource
         Me.OrdersDataGridView.Location = New System.Drawing.Point(13, 183)
         Me.OrdersDataGridView.Name = "OrdersDataGridView"
@@ -245,8 +245,8 @@ Partial Class frmVbDlinqGrids
         'OrderDetailsDataGridView
         '
         Me.OrderDetailsDataGridView.AutoGenerateColumns = False
-        Me.OrderDetailsDataGridView.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.OrderDetailsDataGridView.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewTextBoxColumn31, Me.DataGridViewTextBoxColumn35, Me.DataGridViewTextBoxColumn29, Me.DataGridViewTextBoxColumn30, Me.DataGridViewTextBoxColumn32})
+        Me.OrderDetailsDataGridView.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.OrderDetailsDataGridView.DataSource = Me.OrderDetailsBindingSource
         Me.OrderDetailsDataGridView.Location = New System.Drawing.Point(13, 328)
         Me.OrderDetailsDataGridView.Name = "OrderDetailsDataGridView"

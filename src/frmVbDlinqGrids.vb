@@ -25,6 +25,14 @@ Public Class frmVbDlinqGrids
 
         dbNwind = New Nwind.Northwind(My.Settings.NwindConn)
         CustomersBindingSource.DataSource = dbNwind.Customers
+        ' Mono drops the chained DataMembers set in InitializeComponent, before the parent list
+        ' exists, and its grids keep the columns they bound then; both are bound again here.
+        OrdersBindingSource.DataMember = "Orders"
+        OrderDetailsBindingSource.DataMember = "OrderDetails"
+        OrdersDataGridView.DataSource = Nothing
+        OrdersDataGridView.DataSource = OrdersBindingSource
+        OrderDetailsDataGridView.DataSource = Nothing
+        OrderDetailsDataGridView.DataSource = OrderDetailsBindingSource
 
         ' Lets the grid build its rows before Rows(0) is read below.
         Application.DoEvents()

@@ -97,7 +97,7 @@ Partial Public Class frmVbLinqDemo
 
             ' The summary repeats the freight value 48.29 from so:Freight, so both must be changed
             ' together. With the items above, OrderTotal = 584.00 + 48.29 = 632.29.
-            xeSalesOrderItems.AddAfterThis( _
+            xeSalesOrderItems.AddAfterSelf( _
                 <so:Summary>
                     <so:Items><%= Format(SalesOrderTotalNS(xeSalesOrder), "#,##0.00") %></so:Items>
                     <so:Freight><%= 48.29 %></so:Freight>
@@ -124,13 +124,13 @@ Partial Public Class frmVbLinqDemo
 
             ' The iterator also makes possible selection using array subscripting
             .Text &= vbCrLf & _
-                xeSalesOrder.Elements(XName.Get("OrderDate", "http://www.northwind.com/ns/SalesOrder"))(0) & " = OrderDate"
+                xeSalesOrder.Elements(XName.Get("OrderDate", "http://www.northwind.com/ns/SalesOrder"))(0).Value & " = OrderDate"
             .Text &= vbCrLf & _
-                xeSalesOrder.Elements(XName.Get("RequiredDate", "http://www.northwind.com/ns/SalesOrder"))(0) & " = RequiredDate"
+                xeSalesOrder.Elements(XName.Get("RequiredDate", "http://www.northwind.com/ns/SalesOrder"))(0).Value & " = RequiredDate"
             .Text &= vbCrLf & _
-                xeSalesOrder.Elements(XName.Get("ShipDate", "http://www.northwind.com/ns/SalesOrder"))(0) & " = ShipDate"
+                xeSalesOrder.Elements(XName.Get("ShipDate", "http://www.northwind.com/ns/SalesOrder"))(0).Value & " = ShipDate"
             .Text &= vbCrLf & _
-                xeBillTo.Elements(XName.Get("CompanyName", "http://www.northwind.com/ns/BillTo"))(0) & " = CompanyName"
+                xeBillTo.Elements(XName.Get("CompanyName", "http://www.northwind.com/ns/BillTo"))(0).Value & " = CompanyName"
 
         End With
 
@@ -228,8 +228,8 @@ Partial Public Class frmVbLinqDemo
         ' Integer times Decimal gives Decimal, so the lambda yields Decimals for Sum. An order
         ' with no LineItem elements sums to 0.
         Dim decResult As Decimal = _
-          Sequence.Sum( _
-            Sequence.Select( _
+          Enumerable.Sum( _
+            Enumerable.Select( _
               xeSO.Descendants("LineItem"), Function(xeLineItem As XElement) _
                 (CType(xeLineItem.Elements("Quantity")(0), Integer) * CType(xeLineItem.Elements("UnitPrice")(0), Decimal)) * _
                 (1 - CType(xeLineItem.Elements("Discount")(0), Decimal))))
@@ -270,16 +270,16 @@ Partial Public Class frmVbLinqDemo
                                            <OrderDate><%= Format(so.OrderDate, "yyyy-MM-dd") %></OrderDate>
                                            <CustomerID><%= so.CustomerID %></CustomerID>
                                            <BillTo>
-                                               <CompanyName><%= so.Customer.CompanyName %></CompanyName>
-                                               <ContactName><%= so.Customer.ContactName %></ContactName>
-                                               <ContactTitle><%= so.Customer.ContactTitle %></ContactTitle>
-                                               <Address><%= so.Customer.Address %></Address>
-                                               <City><%= so.Customer.City %></City>
-                                               <Region><%= so.Customer.Region %></Region>
-                                               <PostalCode><%= so.Customer.PostalCode %></PostalCode>
-                                               <Country><%= so.Customer.Country %></Country>
-                                               <Phone><%= so.Customer.Phone %></Phone>
-                                               <Fax><%= so.Customer.Fax %></Fax>
+                                               <CompanyName><%= so.Customers.CompanyName %></CompanyName>
+                                               <ContactName><%= so.Customers.ContactName %></ContactName>
+                                               <ContactTitle><%= so.Customers.ContactTitle %></ContactTitle>
+                                               <Address><%= so.Customers.Address %></Address>
+                                               <City><%= so.Customers.City %></City>
+                                               <Region><%= so.Customers.Region %></Region>
+                                               <PostalCode><%= so.Customers.PostalCode %></PostalCode>
+                                               <Country><%= so.Customers.Country %></Country>
+                                               <Phone><%= so.Customers.Phone %></Phone>
+                                               <Fax><%= so.Customers.Fax %></Fax>
                                            </BillTo>
                                            <RequiredDate><%= Format(so.RequiredDate, "yyyy-MM-dd") %></RequiredDate>
                                            <ShipDate><%= Format(so.RequiredDate, "yyyy-MM-dd") %></ShipDate>
@@ -295,11 +295,11 @@ Partial Public Class frmVbLinqDemo
                                            <LineItems>
                                                <%= From soi In so.OrderDetails _
                                                    Select _
-                                                   <LineItem ProductID=<%= soi.Product.ProductID %>
+                                                   <LineItem ProductID=<%= soi.Products.ProductID %>
                                                             UnitPrice=<%= soi.UnitPrice %>
                                                                 Quantity=<%= soi.Quantity %>
                                                                 Discount=<%= soi.Discount %>>
-                                                           <ProductName><%= soi.Product.ProductName %></ProductName>
+                                                           <ProductName><%= soi.Products.ProductName %></ProductName>
                                                            <ExtendedPrice><%= FormatCurrency((soi.Quantity * soi.UnitPrice), 2) %></ExtendedPrice>
                                                    </LineItem>
                                                %>

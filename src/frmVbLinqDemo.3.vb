@@ -39,7 +39,7 @@ Partial Public Class frmVbLinqDemo
               New XElement(XName.Get("Order"), _
                 New XElement(XName.Get("OrderID"), o.OrderID), _
                 New XElement(XName.Get("ShipName"), o.ShipName), _
-                From d In o.Order_Details _
+                From d In o.OrderDetails _
                 Select _
                   New XElement(XName.Get("LineItem"), _
                     New XElement(XName.Get("OrderID"), d.OrderID), _
