@@ -97,7 +97,7 @@ Public Class frmVbDlinqGrids
 
     Private Sub btnUpdateOrder_Click( _
                 ByVal sender As System.Object, _
-                ByVal e As System.EventArgs) Handles btnUpdateData.Click
+                ByVal e As System.EventArgs) Handles btnUpdateData.Click, CustomersBindingNavigatorSaveItem.Click
 
         UpdateNewCustomerObjects()
     End Sub
@@ -191,6 +191,8 @@ Public Class frmVbDlinqGrids
             ' A new context makes the grid show rows loaded from the database instead of the
             ' objects just added.
             dbNwind = New Nwind.Northwind(My.Settings.NwindConn)
+            ' Mono: the current row must stand in the list bound next, so the first is made current.
+            CustomersBindingSource.MoveFirst()
             CustomersBindingSource.DataSource = dbNwind.Customers
             CustomersDataGridView.Rows(0).Selected = True
             btnNewCustomer.Enabled = False
@@ -236,6 +238,8 @@ Public Class frmVbDlinqGrids
         Else
             ' A new context drops the removed objects so the grid is rebound to current data.
             dbNwind = New Nwind.Northwind(My.Settings.NwindConn)
+            ' Mono: the current row must stand in the list bound next, so the first is made current.
+            CustomersBindingSource.MoveFirst()
             CustomersBindingSource.DataSource = dbNwind.Customers
             btnNewCustomer.Enabled = True
             btnDropCustomer.Enabled = False
@@ -352,7 +356,7 @@ Public Class frmVbDlinqGrids
             ' current row leaves them as they are.
             If blnFilled AndAlso _
                 CustomersDataGridView.CurrentRow.Cells(0).Value = "ABOGC" AndAlso _
-                CustomersDataGridView.IsCurrentRowDirty Then
+                (CustomersDataGridView.IsCurrentRowDirty OrElse blnCellEdited) Then
 
                 ' enable Save buttons
 
@@ -376,7 +380,7 @@ Public Class frmVbDlinqGrids
         Try
             If blnFilled AndAlso _
                 OrdersDataGridView.CurrentRow.Cells(1).Value = "ABOGC" AndAlso _
-                OrdersDataGridView.IsCurrentRowDirty Then
+                (OrdersDataGridView.IsCurrentRowDirty OrElse blnCellEdited) Then
 
                 ' enable Save buttons
 
@@ -401,7 +405,7 @@ Public Class frmVbDlinqGrids
             If blnFilled AndAlso _
                    OrdersDataGridView.CurrentRow.Cells(1).Value = "ABOGC" Then
 
-                If OrderDetailsDataGridView.IsCurrentRowDirty Then
+                If OrderDetailsDataGridView.IsCurrentRowDirty OrElse blnCellEdited Then
 
                     ' enable Save buttons
 
@@ -416,6 +420,81 @@ Public Class frmVbDlinqGrids
         Catch
         End Try
 
+    End Sub
+
+    ' Mono deletes the selected rows on the Delete key without raising UserDeletingRow and
+    ' UserDeletedRow: here each selected row is offered to them and removed where they allow it,
+    ' and the selection is cleared so that Mono deletes nothing more.
+    Private Sub DataGridViews_KeyDown( _
+            ByVal sender As Object, _
+            ByVal e As System.Windows.Forms.KeyEventArgs) _
+            Handles CustomersDataGridView.KeyDown, OrdersDataGridView.KeyDown, OrderDetailsDataGridView.KeyDown
+
+        Dim grid = CType(sender, DataGridView)
+        If e.KeyCode <> Keys.Delete Then Return
+        For Each row In grid.SelectedRows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).ToList()
+            grid.ClearSelection()
+            Dim args As New DataGridViewRowCancelEventArgs(row)
+            RaiseGridEvent(grid, "OnUserDeletingRow", args)
+            If Not args.Cancel Then
+                CType(grid.DataSource, BindingSource).RemoveAt(row.Index)
+                RaiseGridEvent(grid, "OnUserDeletedRow", New DataGridViewRowEventArgs(row))
+            End If
+        Next
+    End Sub
+
+    Private Sub RaiseGridEvent(ByVal grid As DataGridView, ByVal strMethod As String, ByVal args As EventArgs)
+        GetType(DataGridView).GetMethod(strMethod, _
+            System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance) _
+            .Invoke(grid, New Object() {args})
+    End Sub
+
+    ' Mono keeps IsCurrentRowDirty False and raises no CurrentItemChanged when a grid writes an
+    ' edited cell to its current item; the grids' CellValueChanged runs the matching handler in
+    ' its place, with the row marked as edited.
+    Dim blnCellEdited As Boolean
+
+    Private Sub DataGridViews_CellValueChanged( _
+            ByVal sender As Object, _
+            ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) _
+            Handles CustomersDataGridView.CellValueChanged, OrdersDataGridView.CellValueChanged, _
+                    OrderDetailsDataGridView.CellValueChanged
+
+        blnCellEdited = True
+        If sender Is CustomersDataGridView Then CustomersBindingSource_CurrentItemChanged(sender, e)
+        If sender Is OrdersDataGridView Then OrdersBindingSource_CurrentItemChanged(sender, e)
+        If sender Is OrderDetailsDataGridView Then OrderDetailsBindingSource_CurrentItemChanged(sender, e)
+        blnCellEdited = False
+    End Sub
+
+    ''' <summary>
+    ''' Mono swaps a child list when the parent row changes while the child CurrencyManager keeps
+    ''' its old position, and throws where that position does not fit the new list. These run
+    ''' before the swap and set the child positions to fit: the first row, or none for an empty list.
+    ''' </summary>
+    Private Sub CustomersBindingSource_CurrentChanged( _
+            ByVal sender As Object, _
+            ByVal e As System.EventArgs) Handles CustomersBindingSource.CurrentChanged
+
+        Dim cust = TryCast(CustomersBindingSource.Current, Nwind.Customers)
+        If cust IsNot Nothing Then
+            FitPosition(OrdersBindingSource, cust.Orders.Count)
+            FitPosition(OrderDetailsBindingSource, If(cust.Orders.Count > 0, cust.Orders(0).OrderDetails.Count, 0))
+        End If
+    End Sub
+
+    Private Sub OrdersBindingSource_CurrentChanged( _
+            ByVal sender As Object, _
+            ByVal e As System.EventArgs) Handles OrdersBindingSource.CurrentChanged
+
+        Dim order = TryCast(OrdersBindingSource.Current, Nwind.Orders)
+        FitPosition(OrderDetailsBindingSource, If(order Is Nothing, 0, order.OrderDetails.Count))
+    End Sub
+
+    Private Sub FitPosition(ByVal source As BindingSource, ByVal intCount As Integer)
+        GetType(CurrencyManager).GetField("listposition", _
+            System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance) _
+            .SetValue(source.CurrencyManager, If(intCount > 0, 0, -1))
     End Sub
 
     Private Sub CustomersDataGridView_UserDeletingRow( _
