@@ -228,9 +228,18 @@ Namespace System.Data.DLinq
             End If
             For Each a In MetaType.Of(entity.GetType()).Associations.Where(Function(x) x.IsSet)
                 For Each child In DirectCast(a.Field.GetValue(entity), IEntitySet).Loaded
-                    If Not _tracked.Contains(child) Then CollectNew(child, news)
+                    If Not _tracked.Contains(child) Then
+                        HandKey(entity, a, child)
+                        CollectNew(child, news)
+                    End If
                 Next
             Next
+        End Sub
+
+        ''' <summary>Gives a new child the key of the parent whose set holds it.</summary>
+        Private Shared Sub HandKey(ByVal parent As Object, ByVal a As MetaAssociation, ByVal child As Object)
+            Dim key = MetaType.Of(a.OtherType).Column(a.Key)
+            key.Field.SetValue(child, FromDb(MetaType.Of(parent.GetType()).Ids(0).Field.GetValue(parent), key.Field.FieldType))
         End Sub
 
         Private Sub InsertRow(ByVal entity As Object, ByVal news As List(Of Object), ByVal tx As IDbTransaction)
@@ -247,11 +256,8 @@ Namespace System.Data.DLinq
                 Next
             End Using
             For Each a In meta.Associations.Where(Function(x) x.IsSet)
-                Dim key = MetaType.Of(a.OtherType).Column(a.Key)
                 For Each child In DirectCast(a.Field.GetValue(entity), IEntitySet).Loaded
-                    If news.Contains(child) Then
-                        key.Field.SetValue(child, FromDb(meta.Ids(0).Field.GetValue(entity), key.Field.FieldType))
-                    End If
+                    If news.Contains(child) Then HandKey(entity, a, child)
                 Next
             Next
         End Sub
