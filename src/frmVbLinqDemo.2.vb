@@ -282,7 +282,7 @@ Partial Public Class frmVbLinqDemo
                                                <Fax><%= so.Customers.Fax %></Fax>
                                            </BillTo>
                                            <RequiredDate><%= Format(so.RequiredDate, "yyyy-MM-dd") %></RequiredDate>
-                                           <ShipDate><%= Format(so.RequiredDate, "yyyy-MM-dd") %></ShipDate>
+                                           <ShipDate><%= Format(so.ShippedDate, "yyyy-MM-dd") %></ShipDate>
                                            <Freight><%= Format(so.Freight, "#,##0.00") %></Freight>
                                            <ShipTo>
                                                <ShipName><%= so.ShipName %></ShipName>
@@ -311,8 +311,6 @@ Partial Public Class frmVbLinqDemo
         ' The elapsed time covers the query, building the document and rendering it to text, but
         ' not the file save that follows.
         txtTime.Text = Format(SWatch.ElapsedTime, "#,##0.000")
-        ' strPath is joined directly to the file name, so it must already end with a directory
-        ' separator.
         xdSalesOrders.Save(strPath & "LiteralXmlFromNwind.xml")
         Me.Cursor = Cursors.Default
 

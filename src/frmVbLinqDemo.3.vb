@@ -34,6 +34,7 @@ Partial Public Class frmVbLinqDemo
           New XElement(XName.Get("Customer"), _
             New XElement(XName.Get("CustomerID"), c.CustomerID), _
             New XElement(XName.Get("CompanyName"), c.CompanyName), _
+            New XElement(XName.Get("Country"), c.Country), _
             From o In c.Orders _
             Select _
               New XElement(XName.Get("Order"), _
@@ -50,8 +51,6 @@ Partial Public Class frmVbLinqDemo
               ) _
           ) _
       ))
-    ' File names are appended directly to strPath, so strPath must end with a directory
-    ' separator.
     CustomersXml.Save(strPath & "Customers.xml", True)
     ' Counts only top-level Customer elements, which is one per customer row, not the nested
     ' orders or line items.

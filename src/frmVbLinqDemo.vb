@@ -216,9 +216,10 @@ Private Sub InitializeComponent()
     Private objNwind As New NwindObjs.NwindObj
     ''' <summary>
     ''' Strips "bin\Debug" from the startup path so that files resolve against the project folder
-    ''' during a debug run. From any other folder the path is left unchanged.
+    ''' during a debug run. From any other folder the path is left unchanged. It ends with a
+    ''' directory separator, so file names are joined straight to it.
     ''' </summary>
-    Private strPath As String = Replace(Application.StartupPath, "bin\Debug", "")
+    Private strPath As String = Replace(Application.StartupPath, "bin\Debug", "") & IO.Path.DirectorySeparatorChar
     Private SWatch As New Stopwatch
 
     Friend WithEvents CustEvent As Nwind.Customers
