@@ -1,10 +1,18 @@
 Namespace NwindObjs
 
     ''' <summary>
-    ''' Northwind data held as application objects rather than entities.
+    ''' Northwind data held as application objects rather than entities: the orders and line items
+    ''' read from the XML files that Create Nwind XML Files writes.
     ''' </summary>
     Public Class NwindObj
+        Public ReadOnly Orders As New List(Of Order)
         Public ReadOnly LineItems As New List(Of LineItem)
+    End Class
+
+    Public Class Order
+        Public OrderID As Integer
+        Public ShipName As String
+        Public OrderDate As DateTime
     End Class
 
     Public Class LineItem

@@ -228,4 +228,17 @@ Private Sub InitializeComponent()
         SalesOrderLiteralWithNamespaces()
     End Sub
 
+    ''' <summary>
+    ''' End stops the whole application, including the grid form hidden behind this one.
+    ''' </summary>
+    Private Sub frmVbLinqDemo_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        End
+    End Sub
+
+    Private Sub btnOpenDlinq_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenDlinq.Click
+        ' Hiding rather than closing keeps FormClosed, and so End, from running.
+        Me.Hide()
+        frmVbDlinqGrids.Show()
+    End Sub
+
 End Class

@@ -100,4 +100,60 @@ Public Class XLinqFormTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub OpenDLinqGridFormHidesThisFormAndShowsTheGridForm()
+        Click(form, "btnOpenDlinq")
+
+        Assert.False(form.Visible)
+        Dim grids = Application.OpenForms.OfType(Of frmVbDlinqGrids).Single(Function(f) f.Visible)
+        grids.Hide()
+    End Sub
+
+    <Fact>
+    Public Sub XmlDocFromJoinsShowsAndSavesTheOrdersShippedToSwitzerland()
+        File.Delete(OutputFile("XmlDocFromJoins.xml"))
+        Click(form, "btnXmlFromJoins")
+
+        Dim orders = XElement.Parse(Text).Elements("SalesOrder").ToList()
+        Assert.Equal({"10250", "10256", "10259", "10260", "10264", "10266", "10270", "10272"},
+                     orders.Select(Function(o) o.Attribute("OrderID").Value))
+        Assert.Equal("Glacier Fine Foods", orders(1).Element("CompanyName").Value)
+        Assert.Equal({"Alpine Cheese", "Orange Marmalade", "Oat Biscuits"},
+                     orders(1).Element("LineItems").Elements().Select(Function(li) li.Element("ProductName").Value))
+        Assert.NotEqual("", Find(Of TextBox)(form, "txtTime").Text)
+        Assert.Equal(orders.Count, XDocument.Load(OutputFile("XmlDocFromJoins.xml")).Root.Elements().Count())
+    End Sub
+
+    <Fact>
+    Public Sub PopulateNwindObjectsReadsTheXmlFilesOnceTheyAreWritten()
+        File.Delete(OutputFile("Orders.xml"))
+        Click(form, "cmdPopulateObjects")
+        Assert.Contains("click Create Nwind XML Files first", Text)
+
+        Find(Of CheckBox)(form, "chkTest").Checked = False
+        Click(form, "btnCreateXmlFiles")
+        Click(form, "cmdPopulateObjects")
+        Assert.Equal("Populated 24 Order and 60 LineItem objects", Lines()(0).Substring(0, 42))
+        Assert.NotEqual("", Find(Of TextBox)(form, "txtTime").Text)
+    End Sub
+
+    <Fact>
+    Public Sub PopulateNwindObjectsListsByTheBranchTheCheckBoxesPick()
+        Find(Of CheckBox)(form, "chkTest").Checked = False
+        Click(form, "btnCreateXmlFiles")
+        Find(Of CheckBox)(form, "chkTest").Checked = True
+        Dim expected As New Dictionary(Of String, String) From {
+            {"False False", "10252; 1; 22.2500 27"}, {"False True", "10261; 1; 22.2500 27"},
+            {"True False", "10252; 1; 22.2500 15"}, {"True True", "10261; 1; 22.2500 15"}}
+        For Each pair In expected
+            Dim flags = pair.Key.Split(" "c)
+            Find(Of CheckBox)(form, "chkJoins").Checked = CBool(flags(0))
+            Find(Of CheckBox)(form, "chkOrderBy").Checked = CBool(flags(1))
+            Click(form, "cmdPopulateObjects")
+
+            Dim items = Lines().Where(Function(l) l.Split(";"c).Length = 3).ToList()
+            Assert.Equal(pair.Value, items(0) & " " & items.Count)
+        Next
+    End Sub
+
 End Class
