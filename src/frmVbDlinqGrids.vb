@@ -432,8 +432,9 @@ Public Class frmVbDlinqGrids
 
         Dim grid = CType(sender, DataGridView)
         If e.KeyCode <> Keys.Delete Then Return
-        For Each row In grid.SelectedRows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).ToList()
-            grid.ClearSelection()
+        Dim rows = grid.SelectedRows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).ToList()
+        grid.ClearSelection()
+        For Each row In rows
             Dim args As New DataGridViewRowCancelEventArgs(row)
             RaiseGridEvent(grid, "OnUserDeletingRow", args)
             If Not args.Cancel Then
