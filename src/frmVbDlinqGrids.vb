@@ -238,8 +238,11 @@ Public Class frmVbDlinqGrids
         Else
             ' A new context drops the removed objects so the grid is rebound to current data.
             dbNwind = New Nwind.Northwind(My.Settings.NwindConn)
-            ' Mono: the current row must stand in the list bound next, so the first is made current.
+            ' Mono: the current row must stand in the list bound next, so the first is made current,
+            ' and the orders' position must fit the first customer's orders, also where 'ABOGC' has
+            ' none left.
             CustomersBindingSource.MoveFirst()
+            FitPosition(OrdersBindingSource, 1)
             CustomersBindingSource.DataSource = dbNwind.Customers
             btnNewCustomer.Enabled = True
             btnDropCustomer.Enabled = False
@@ -424,7 +427,8 @@ Public Class frmVbDlinqGrids
 
     ' Mono deletes the selected rows on the Delete key without raising UserDeletingRow and
     ' UserDeletedRow: here each selected row is offered to them and removed where they allow it,
-    ' and the selection is cleared so that Mono deletes nothing more.
+    ' and the selection is cleared so that Mono deletes nothing more. No cell stays current, so
+    ' that removing the rows moves none onto the new row.
     Private Sub DataGridViews_KeyDown( _
             ByVal sender As Object, _
             ByVal e As System.Windows.Forms.KeyEventArgs) _
@@ -434,20 +438,21 @@ Public Class frmVbDlinqGrids
         If e.KeyCode <> Keys.Delete Then Return
         Dim rows = grid.SelectedRows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).ToList()
         grid.ClearSelection()
+        grid.CurrentCell = Nothing
         For Each row In rows
             Dim args As New DataGridViewRowCancelEventArgs(row)
-            RaiseGridEvent(grid, "OnUserDeletingRow", args)
+            InvokeGrid(grid, "OnUserDeletingRow", args)
             If Not args.Cancel Then
                 CType(grid.DataSource, BindingSource).RemoveAt(row.Index)
-                RaiseGridEvent(grid, "OnUserDeletedRow", New DataGridViewRowEventArgs(row))
+                InvokeGrid(grid, "OnUserDeletedRow", New DataGridViewRowEventArgs(row))
             End If
         Next
     End Sub
 
-    Private Sub RaiseGridEvent(ByVal grid As DataGridView, ByVal strMethod As String, ByVal args As EventArgs)
+    Private Sub InvokeGrid(ByVal grid As DataGridView, ByVal strMethod As String, ByVal ParamArray args() As Object)
         GetType(DataGridView).GetMethod(strMethod, _
             System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance) _
-            .Invoke(grid, New Object() {args})
+            .Invoke(grid, args)
     End Sub
 
     ' Mono keeps IsCurrentRowDirty False and raises no CurrentItemChanged when a grid writes an
@@ -462,6 +467,8 @@ Public Class frmVbDlinqGrids
                     OrderDetailsDataGridView.CellValueChanged
 
         blnCellEdited = True
+        ' A value typed into the new row's item keeps it.
+        ForgetNewRowItem(sender)
         If sender Is CustomersDataGridView Then CustomersBindingSource_CurrentItemChanged(sender, e)
         If sender Is OrdersDataGridView Then OrdersBindingSource_CurrentItemChanged(sender, e)
         If sender Is OrderDetailsDataGridView Then OrderDetailsBindingSource_CurrentItemChanged(sender, e)
@@ -477,6 +484,8 @@ Public Class frmVbDlinqGrids
             ByVal sender As Object, _
             ByVal e As System.EventArgs) Handles CustomersBindingSource.CurrentChanged
 
+        DropNewRowItem(OrdersDataGridView, e)
+        DropNewRowItem(OrderDetailsDataGridView, e)
         Dim cust = TryCast(CustomersBindingSource.Current, Nwind.Customers)
         If cust IsNot Nothing Then
             FitPosition(OrdersBindingSource, cust.Orders.Count)
@@ -488,6 +497,7 @@ Public Class frmVbDlinqGrids
             ByVal sender As Object, _
             ByVal e As System.EventArgs) Handles OrdersBindingSource.CurrentChanged
 
+        DropNewRowItem(OrderDetailsDataGridView, e)
         Dim order = TryCast(OrdersBindingSource.Current, Nwind.Orders)
         FitPosition(OrderDetailsBindingSource, If(order Is Nothing, 0, order.OrderDetails.Count))
     End Sub
@@ -496,6 +506,76 @@ Public Class frmVbDlinqGrids
         GetType(CurrencyManager).GetField("listposition", _
             System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance) _
             .SetValue(source.CurrencyManager, If(intCount > 0, 0, -1))
+    End Sub
+
+    ''' <summary>
+    ''' Mono adds an item for a grid's new row when the row becomes current, two where the last row
+    ''' was current, and on leaving the row it runs CancelEdit, which adds one more and raises
+    ''' UserDeletedRow for a row nobody deleted. Here, as in .NET, one item is added and its row
+    ''' takes the new row's place, with a new row below it. While nothing is typed into the item,
+    ''' Mono is kept in its state of editing a new row, so that it adds no other, and the item
+    ''' leaves the list when another row becomes current, the grid loses the focus or the parent
+    ''' row changes.
+    ''' </summary>
+    Dim NewRowItems As New Dictionary(Of DataGridView, Object)
+
+    Private Sub ChildGrids_CurrentCellChanged( _
+            ByVal sender As Object, _
+            ByVal e As System.EventArgs) _
+            Handles OrdersDataGridView.CurrentCellChanged, OrderDetailsDataGridView.CurrentCellChanged
+
+        Dim grid = CType(sender, DataGridView)
+        Dim row = grid.CurrentRow
+        If row IsNot Nothing AndAlso NewRowItems.ContainsKey(grid) AndAlso _
+           row.DataBoundItem Is NewRowItems(grid) Then Return
+        DropNewRowItem(grid, e)
+        If row IsNot Nothing AndAlso row.IsNewRow AndAlso row.DataBoundItem Is Nothing Then
+            Dim item = CType(grid.DataSource, BindingSource).AddNew()
+            InvokeGrid(grid, "RemoveEditingRow")
+            KeepNewRowItem(grid, item)
+        End If
+    End Sub
+
+    ''' <summary>Raised where Mono added the new row's item itself, after the position moved.</summary>
+    Private Sub ChildGrids_UserAddedRow( _
+            ByVal sender As Object, _
+            ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) _
+            Handles OrdersDataGridView.UserAddedRow, OrderDetailsDataGridView.UserAddedRow
+
+        KeepNewRowItem(sender, e.Row.DataBoundItem)
+    End Sub
+
+    Private Sub KeepNewRowItem(ByVal grid As DataGridView, ByVal item As Object)
+        SetNewRowEditing(grid, False)
+        InvokeGrid(grid, "PrepareEditingRow", False, False)
+        SetNewRowEditing(grid, True)
+        NewRowItems(grid) = item
+    End Sub
+
+    Private Sub DropNewRowItem( _
+            ByVal sender As Object, _
+            ByVal e As System.EventArgs) _
+            Handles OrdersDataGridView.Leave, OrderDetailsDataGridView.Leave
+
+        Dim grid = CType(sender, DataGridView)
+        If Not NewRowItems.ContainsKey(grid) Then Return
+        Dim item = NewRowItems(grid)
+        ForgetNewRowItem(grid)
+        If grid.CurrentRow IsNot Nothing AndAlso grid.CurrentRow.DataBoundItem Is item Then
+            grid.CurrentCell = Nothing
+        End If
+        CType(grid.DataSource, BindingSource).Remove(item)
+    End Sub
+
+    Private Sub ForgetNewRowItem(ByVal grid As DataGridView)
+        NewRowItems.Remove(grid)
+        SetNewRowEditing(grid, False)
+    End Sub
+
+    Private Sub SetNewRowEditing(ByVal grid As DataGridView, ByVal blnEditing As Boolean)
+        GetType(DataGridView).GetField("new_row_editing", _
+            System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance) _
+            .SetValue(grid, blnEditing)
     End Sub
 
     Private Sub CustomersDataGridView_UserDeletingRow( _

@@ -46,6 +46,33 @@ Public Class GridFormTests
     End Sub
 
     <Fact>
+    Public Sub LeavingTheNewRowsOfTheOrdersAndLinesAddsAndDeletesNothing()
+        Dim before As New Nwind.Northwind(NwindConn)
+        Dim orders = before.Orders.Count()
+        Dim lines = before.OrderDetails.Count()
+        SelectRow(Grid("Customers"), 1)
+        SelectRow(Grid("Orders"), Grid("Orders").NewRowIndex)
+        SelectRow(Grid("Orders"), 0)
+        SelectRow(Grid("OrderDetails"), Grid("OrderDetails").NewRowIndex - 1)
+        SelectRow(Grid("OrderDetails"), Grid("OrderDetails").NewRowIndex)
+        SelectRow(Grid("OrderDetails"), 0)
+        SelectRow(Grid("OrderDetails"), Grid("OrderDetails").NewRowIndex)
+        SelectRow(Grid("Orders"), 1)
+        SelectRow(Grid("OrderDetails"), Grid("OrderDetails").NewRowIndex)
+        SelectRow(Grid("Customers"), 2)
+        SelectRow(Grid("Orders"), Grid("Orders").NewRowIndex)
+        SelectRow(Grid("Customers"), 1)
+
+        Assert.Equal({"10251", "10262", "10271"}, Column(Grid("Orders"), 0))
+        Dim db As New Nwind.Northwind(NwindConn)
+        Assert.Equal(orders, db.Orders.Count())
+        Assert.Equal(lines, db.OrderDetails.Count())
+        Click(form, "btnNewCustomer")
+        Assert.Equal(orders + 1, db.Orders.Count())
+        Assert.Equal(lines + 3, db.OrderDetails.Count())
+    End Sub
+
+    <Fact>
     Public Sub AddNewCustomerSavesItWithAnOrderOfThreeLines()
         Click(form, "btnNewCustomer")
 
@@ -91,6 +118,25 @@ Public Class GridFormTests
     End Sub
 
     <Fact>
+    Public Sub UpdateDataSavesALineTypedIntoTheNewRowAndNoBlankOrder()
+        Click(form, "btnNewCustomer")
+        SelectRow(Grid("OrderDetails"), Grid("OrderDetails").NewRowIndex)
+        EditCell(Grid("OrderDetails"), 2, "4")
+        EditCell(Grid("OrderDetails"), 1, "5")
+        EditCell(Grid("Orders"), 7, "20")
+        SelectRow(Grid("Orders"), Grid("Orders").NewRowIndex)
+
+        Assert.True(Find(Of CheckBox)(form, "chkOrder").Checked)
+        Assert.True(Find(Of CheckBox)(form, "chkDetails").Checked)
+        Click(form, "btnUpdateData")
+
+        Dim order = AbogcOrder(New Nwind.Northwind(NwindConn))
+        Assert.Equal(20D, order.Freight.Value)
+        Assert.Equal({1, 2, 3, 4}, order.OrderDetails.Select(Function(d) d.ProductID))
+        Assert.Equal(5, order.OrderDetails.Last().Quantity)
+    End Sub
+
+    <Fact>
     Public Sub UpdateDataWithNoBoxCheckedPutsTheEditsBack()
         Click(form, "btnNewCustomer")
         EditCell(Grid("Orders"), 8, "Another Ship Name")
@@ -116,6 +162,10 @@ Public Class GridFormTests
         Assert.DoesNotContain(db.OrderDetails, Function(d) d.OrderID = orderId)
         Assert.Empty(Column(Grid("Orders"), 0))
         Assert.Empty(Column(Grid("OrderDetails"), 0))
+
+        Click(form, "btnDropCustomer")
+        Assert.Null(Customer(New Nwind.Northwind(NwindConn), "ABOGC"))
+        Assert.Equal("ALPIN", Column(Grid("Customers"), 0)(0))
     End Sub
 
     <Fact>
@@ -126,6 +176,10 @@ Public Class GridFormTests
 
         Assert.Equal({1, 3}, AbogcOrder(New Nwind.Northwind(NwindConn)).OrderDetails.Select(Function(d) d.ProductID))
         Assert.Equal({"1", "3"}, Column(Grid("OrderDetails"), 2))
+
+        Assert.Equal({"Deleting Order Details Record"}, DeleteRow(Grid("OrderDetails"), 1, "OK"))
+        Assert.Equal({1}, AbogcOrder(New Nwind.Northwind(NwindConn)).OrderDetails.Select(Function(d) d.ProductID))
+        Assert.Equal({"1"}, Column(Grid("OrderDetails"), 2))
     End Sub
 
     <Fact>
