@@ -1,5 +1,5 @@
-Imports System.Xml.XLinq
-Imports System.Query
+Imports System.Xml.Linq
+Imports System.Linq
 Imports VbLinqDemo.Nwind
 
 Partial Public Class frmVbLinqDemo

@@ -1,6 +1,6 @@
-Imports System.Xml.XLinq
+Imports System.Xml.Linq
 Imports System.Data.DLinq
-Imports System.Query
+Imports System.Linq
 
 Partial Public Class frmVbLinqDemo
   Inherits System.Windows.Forms.Form
