@@ -13,9 +13,9 @@ Imports VbLinqDemo.XLinqSamples.AirportsAustralia
 Partial Public Class frmVbLinqDemo
     Inherits System.Windows.Forms.Form
 
-    Public Class _Closure_LiteralXmlFromNwind_B1_10
+    Public Class LiteralXmlQuery
 
-        Public strCountry_46 As String
+        Public strCountry As String
         Public a As frmVbLinqDemo
 
         ''' <summary>
@@ -23,7 +23,7 @@ Partial Public Class frmVbLinqDemo
         ''' Shippers, plus Products and Products.Suppliers for each line item) must resolve to a
         ''' row. A Nothing there makes the member access throw; it does not leave the element empty.
         ''' </summary>
-        Friend Function _Lambda_LiteralXmlFromNwind_BF_10(ByVal o As Nwind.Orders) As System.Xml.Linq.XElement
+        Friend Function BuildSalesOrder(ByVal o As Nwind.Orders) As System.Xml.Linq.XElement
             Dim SalesOrder = <SalesOrder EmployeeID=<%= o.EmployeeID %> ShipVia=<%= o.ShipVia %>>
                                  <OrderID><%= o.OrderID %></OrderID>
                                  <BillTo CustomerID=<%= o.Customers.CustomerID %>>
@@ -53,7 +53,7 @@ Partial Public Class frmVbLinqDemo
                                  </ShipTo>
                                  <LineItems>
                                      <%= From d In o.OrderDetails
-                                         Select _Lambda_LiteralXmlFromNwind_DD_1C(d) %>
+                                         Select BuildLineItem(d) %>
                                  </LineItems>
                                  <SalesContact>
                                      <SalesPerson><%= o.Employees.FirstName & " " & o.Employees.LastName %></SalesPerson>
@@ -76,7 +76,7 @@ Partial Public Class frmVbLinqDemo
         ''' Builds one LineItem per order detail. OrderID is repeated as an attribute so each item
         ''' still names its order when it is read on its own.
         ''' </summary>
-        Friend Function _Lambda_LiteralXmlFromNwind_DD_1C(ByVal d As Nwind.OrderDetails) As _
+        Friend Function BuildLineItem(ByVal d As Nwind.OrderDetails) As _
                 System.Xml.Linq.XElement
             ' Extended is Quantity × UnitPrice × (1 − Discount), so 10 units at 14.00 with a 0.2
             ' discount give 112.00. "C2" renders it as currency in the current culture, and "P1"
@@ -97,19 +97,19 @@ Partial Public Class frmVbLinqDemo
         End Function
 
         ''' <summary>
-        ''' Reads strCountry_46 each time it runs, not when the closure is created. The filter
+        ''' Reads strCountry each time it runs, not when the closure is created. The filter
         ''' therefore follows whatever value the field holds while the query is being enumerated.
         ''' </summary>
-        Friend Function _Lambda_LiteralXmlFromNwind_F9_16(ByVal o As Nwind.Orders) As Boolean
-            _Lambda_LiteralXmlFromNwind_F9_16 = _
-                (o.ShipCountry = Me.strCountry_46)
+        Friend Function IsShippedToCountry(ByVal o As Nwind.Orders) As Boolean
+            IsShippedToCountry = _
+                (o.ShipCountry = Me.strCountry)
         End Function
 
     End Class
 
 
-    Public Class _Anonymous_GenerateAndTestNwindXmlFiles_185_3B
-        Implements IEquatable(Of _Anonymous_GenerateAndTestNwindXmlFiles_185_3B)
+    Public Class ItemAndOrder
+        Implements IEquatable(Of ItemAndOrder)
 
         Private _i As System.Xml.Linq.XElement
         Private _o As System.Xml.Linq.XElement
@@ -118,7 +118,7 @@ Partial Public Class frmVbLinqDemo
         ''' Equal only when both fields are equal. XElement keeps object identity as its equality,
         ''' so two distinct elements with identical XML compare unequal.
         ''' </summary>
-        Public Overloads Function Equals(ByVal val As _Anonymous_GenerateAndTestNwindXmlFiles_185_3B) As Boolean Implements IEquatable(Of _Anonymous_GenerateAndTestNwindXmlFiles_185_3B).Equals
+        Public Overloads Function Equals(ByVal val As ItemAndOrder) As Boolean Implements IEquatable(Of ItemAndOrder).Equals
             Dim result As Boolean = True
 
             ' A Nothing argument is never equal; this also covers the TryCast result from the
@@ -142,7 +142,7 @@ Partial Public Class frmVbLinqDemo
         ''' TryCast turns any other type into Nothing, which the typed Equals treats as unequal.
         ''' </summary>
         Public Overrides Function Equals(ByVal obj As Object) As Boolean
-            Return Equals(TryCast(obj, _Anonymous_GenerateAndTestNwindXmlFiles_185_3B))
+            Return Equals(TryCast(obj, ItemAndOrder))
         End Function
 
         Public Property i() As System.Xml.Linq.XElement
@@ -184,21 +184,21 @@ Partial Public Class frmVbLinqDemo
         End Function
     End Class
 
-    Public Class _Anonymous_GenerateAndTestNwindXmlFiles_184_27
-        Implements IEquatable(Of _Anonymous_GenerateAndTestNwindXmlFiles_184_27)
+    Public Class ItemAndShipCountry
+        Implements IEquatable(Of ItemAndShipCountry)
 
         Private _i As System.Xml.Linq.XElement
         Private _ShipCountry As System.Collections.Generic.IEnumerable(Of System.Xml.Linq.XElement)
 
         Public Overrides Function Equals(ByVal obj As Object) As Boolean
-            Return Equals(TryCast(obj, _Anonymous_GenerateAndTestNwindXmlFiles_184_27))
+            Return Equals(TryCast(obj, ItemAndShipCountry))
         End Function
 
         ''' <summary>
         ''' Equal only when both fields are equal, checked in field order. The second field is
         ''' compared only if the first matches.
         ''' </summary>
-        Public Overloads Function Equals(ByVal val As _Anonymous_GenerateAndTestNwindXmlFiles_184_27) As Boolean Implements IEquatable(Of _Anonymous_GenerateAndTestNwindXmlFiles_184_27).Equals
+        Public Overloads Function Equals(ByVal val As ItemAndShipCountry) As Boolean Implements IEquatable(Of ItemAndShipCountry).Equals
             Dim result As Boolean = True
 
             If ((val) Is (Nothing)) Then
@@ -250,28 +250,28 @@ Partial Public Class frmVbLinqDemo
         End Function
     End Class
 
-    Partial Public Class _Closure_GenerateAndTestNwindXmlFiles_110_10
+    Partial Public Class NwindXmlFilesQuery
 
         ''' <summary>
-        ''' The lambdas below read these fields when they run. strCountry_46 must be assigned before
+        ''' The lambdas below read these fields when they run. strCountry must be assigned before
         ''' any query using the country filters is enumerated.
         ''' </summary>
-        Public Orders_47 As System.Xml.Linq.XDocument
-        Public strCountry_46 As String
-        Public strOrderID_45 As String
+        Public Orders As System.Xml.Linq.XDocument
+        Public strCountry As String
+        Public strOrderID As String
         Public i_54 As System.Xml.Linq.XElement
         Public i_50 As System.Xml.Linq.XElement
-        Public eh As _Anonymous_GenerateAndTestNwindXmlFiles_184_27
-        Public ei As _Anonymous_GenerateAndTestNwindXmlFiles_185_3B
+        Public eh As ItemAndShipCountry
+        Public ei As ItemAndOrder
         Public be As frmVbLinqDemo
-        Public ej As _Anonymous_GenerateAndTestNwindXmlFiles_184_27
-        Public ek As _Anonymous_GenerateAndTestNwindXmlFiles_185_3B
+        Public ej As ItemAndShipCountry
+        Public ek As ItemAndOrder
 
         ''' <summary>
         ''' The Customer element always carries all eleven children, even when a column is Nothing.
         ''' This is why the country filter can look up Country without checking for it.
         ''' </summary>
-        Friend Function _Lambda_GenerateAndTestNwindXmlFiles_11F_14(ByVal c As Nwind.Customers) As _
+        Friend Function BuildCustomer(ByVal c As Nwind.Customers) As _
                 System.Xml.Linq.XElement
             Dim Customer = <Customer>
                                <CustomerID><%= c.CustomerID %></CustomerID>
@@ -292,20 +292,19 @@ Partial Public Class frmVbLinqDemo
 
         ''' <summary>
         ''' The Country lookup assumes the element has a Country child. Elements built by
-        ''' _Lambda_GenerateAndTestNwindXmlFiles_11F_14 always have one. Any other input without it
-        ''' makes the Value access fail.
+        ''' BuildCustomer always have one. Any other input without it makes the Value access fail.
         ''' </summary>
-        Friend Function _Lambda_GenerateAndTestNwindXmlFiles_13A_16(ByVal c As System.Xml.Linq.XElement) As _
+        Friend Function IsInCountry(ByVal c As System.Xml.Linq.XElement) As _
                 Boolean
-            _Lambda_GenerateAndTestNwindXmlFiles_13A_16 = _
-                (c.<Country>(0).Value = Me.strCountry_46)
+            IsInCountry = _
+                (c.<Country>(0).Value = Me.strCountry)
         End Function
 
         ''' <summary>
         ''' Builds a flat Order element without line items or customer data. o.Shippers must resolve
         ''' to a row, or building the Shipper child throws.
         ''' </summary>
-        Friend Function _Lambda_GenerateAndTestNwindXmlFiles_146_14(ByVal o As Nwind.Orders) As System.Xml.Linq.XElement
+        Friend Function BuildOrder(ByVal o As Nwind.Orders) As System.Xml.Linq.XElement
             Dim Order = <Order>
                             <OrderID><%= o.OrderID %></OrderID>
                             <EmployeeID><%= o.EmployeeID %></EmployeeID>
@@ -326,12 +325,12 @@ Partial Public Class frmVbLinqDemo
         End Function
 
         ''' <summary>
-        ''' The ShipCountry lookup assumes the element has a ShipCountry child, which
-        ''' _Lambda_GenerateAndTestNwindXmlFiles_146_14 always writes.
+        ''' The ShipCountry lookup assumes the element has a ShipCountry child, which BuildOrder
+        ''' always writes.
         ''' </summary>
-        Friend Function _Lambda_GenerateAndTestNwindXmlFiles_162_16(ByVal o As System.Xml.Linq.XElement) As Boolean
-            _Lambda_GenerateAndTestNwindXmlFiles_162_16 = _
-                (o.<ShipCountry>(0).Value = Me.strCountry_46)
+        Friend Function IsShippedToCountry(ByVal o As System.Xml.Linq.XElement) As Boolean
+            IsShippedToCountry = _
+                (o.<ShipCountry>(0).Value = Me.strCountry)
         End Function
 
     End Class
