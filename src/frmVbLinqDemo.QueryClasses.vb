@@ -123,13 +123,13 @@ Partial Public Class frmVbLinqDemo
 
             ' A Nothing argument is never equal; this also covers the TryCast result from the
             ' Object overload.
-            If ((val) Is (Nothing)) Then
+            If val Is Nothing Then
                 result = False
             Else
-                If ((Not _i.Equals(val._i))) Then
+                If Not _i.Equals(val._i) Then
                     result = False
                 Else
-                    If ((Not _o.Equals(val._o))) Then
+                    If Not _o.Equals(val._o) Then
                         result = False
                     End If
                 End If
@@ -180,7 +180,7 @@ Partial Public Class frmVbLinqDemo
         ''' dots.
         ''' </summary>
         Public Overrides Function ToString() As String
-            Return "{ " & "i := " & CType(_i, Global.System.Object).ToString() & " " & "o := " & CType(_o, Global.System.Object).ToString() & " " & "}"
+            Return "{ " & "i := " & _i.ToString() & " " & "o := " & _o.ToString() & " " & "}"
         End Function
     End Class
 
@@ -201,13 +201,13 @@ Partial Public Class frmVbLinqDemo
         Public Overloads Function Equals(ByVal val As ItemAndShipCountry) As Boolean Implements IEquatable(Of ItemAndShipCountry).Equals
             Dim result As Boolean = True
 
-            If ((val) Is (Nothing)) Then
+            If val Is Nothing Then
                 result = False
             Else
-                If ((Not _i.Equals(val._i))) Then
+                If Not _i.Equals(val._i) Then
                     result = False
                 Else
-                    If ((Not _ShipCountry.Equals(val._ShipCountry))) Then
+                    If Not _ShipCountry.Equals(val._ShipCountry) Then
                         result = False
                     End If
                 End If
@@ -246,7 +246,7 @@ Partial Public Class frmVbLinqDemo
         End Function
 
         Public Overrides Function ToString() As String
-            Return "{ " & "i := " & CType(_i, Global.System.Object).ToString() & " " & "ShipCountry := " & CType(_ShipCountry, Global.System.Object).ToString() & " " & "}"
+            Return "{ " & "i := " & _i.ToString() & " " & "ShipCountry := " & _ShipCountry.ToString() & " " & "}"
         End Function
     End Class
 
