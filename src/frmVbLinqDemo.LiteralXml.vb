@@ -101,7 +101,7 @@ Partial Public Class frmVbLinqDemo
                 <so:Summary>
                     <so:Items><%= Format(SalesOrderTotalNS(xeSalesOrder), "#,##0.00") %></so:Items>
                     <so:Freight><%= 48.29 %></so:Freight>
-                    <so:OrderTotal><%= Format(CType(SalesOrderTotalNS(xeSalesOrder), Double) + 48.29, "#,##0.00") %></so:OrderTotal>
+                    <so:OrderTotal><%= Format(SalesOrderTotalNS(xeSalesOrder) + 48.29, "#,##0.00") %></so:OrderTotal>
                 </so:Summary> _
             )
 
@@ -181,7 +181,7 @@ Partial Public Class frmVbLinqDemo
         Dim decSimpleSumTotal As Decimal = Me.SumSalesOrder(xeSO)
 
         ' Math.Round on a Decimal rounds half to even by default, so 0.125 becomes 0.12, not 0.13.
-        Return CType(Math.Round(decResult, 2), Decimal)
+        Return Math.Round(decResult, 2)
     End Function
 
     Public Function SalesOrderTotalNS(ByVal xeSO As XElement) As Decimal
@@ -202,7 +202,7 @@ Partial Public Class frmVbLinqDemo
             (1 - decDiscount)
         Next
 
-        Return CType(Math.Round(decResult, 2), Decimal)
+        Return Math.Round(decResult, 2)
     End Function
 
     Public Function TotalSalesOrder(ByVal xeSO As XElement) As Decimal
@@ -221,7 +221,7 @@ Partial Public Class frmVbLinqDemo
         ' rounded line amounts.
         decAggregate = Math.Round(decAggregate, 2)
 
-        Return CType(decAggregate, Decimal)
+        Return decAggregate
     End Function
 
     Public Function SumSalesOrder(ByVal xeSO As XElement) As Decimal
@@ -234,7 +234,7 @@ Partial Public Class frmVbLinqDemo
                 (CType(xeLineItem.Elements("Quantity")(0), Integer) * CType(xeLineItem.Elements("UnitPrice")(0), Decimal)) * _
                 (1 - CType(xeLineItem.Elements("Discount")(0), Decimal))))
 
-        Return CType(Math.Round(decResult, 2), Decimal)
+        Return Math.Round(decResult, 2)
     End Function
 
 #Region " Build an XML file from Northwind rows "
