@@ -95,7 +95,7 @@ Public Class frmVbDlinqGrids
     End Sub
 
 
-    Private Sub btnUpdateOrder_Click( _
+    Private Sub btnUpdateData_Click( _
                 ByVal sender As System.Object, _
                 ByVal e As System.EventArgs) Handles btnUpdateData.Click, CustomersBindingNavigatorSaveItem.Click
 
