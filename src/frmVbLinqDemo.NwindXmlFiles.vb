@@ -138,7 +138,6 @@ Partial Public Class frmVbLinqDemo
       Dim lndLineItems As XDocument = _
          XDocument.Load(strPath & "LineItems.xml")
       If blnJoin Then
-        Dim dcm As Decimal = New Decimal(objNwind.LineItems.Count)
         If blnOrderBy Then
           ' Keeps line items whose OrderID is a multiple of 5, for example 10250 but not 10251.
           ' It then sorts by the parsed integer OrderID and stops after 15 rows.
